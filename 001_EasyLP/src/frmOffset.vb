@@ -74,7 +74,7 @@ Public Class frmOffset
     ''' ind+1 gets bytes 1 and 0. For example, 1.0 gives reply(ind) = &amp;H3F80 and reply(ind+1) =
     ''' &amp;H0000.
     ''' </summary>
-    Private Sub setFloat(ByRef reply() As Integer, ByVal ind As Integer, ByVal s As Single)
+    Public Shared Sub setFloat(ByRef reply() As Integer, ByVal ind As Integer, ByVal s As Single)
         Dim m() As Byte
 
         m = System.BitConverter.GetBytes(s)
@@ -88,7 +88,7 @@ Public Class frmOffset
     ''' Inverse of setFloat: reads the high word from ind and the low word from ind+1, so the two
     ''' must keep the same word order.
     ''' </summary>
-    Private Function getFloat(ByRef reply() As Integer, ByVal ind As Integer) As Single
+    Public Shared Function getFloat(ByRef reply() As Integer, ByVal ind As Integer) As Single
         Dim m() As Byte
         Dim s As Single
 

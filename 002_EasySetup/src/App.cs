@@ -141,7 +141,7 @@ namespace EasySetup
                 // The Bitmap keeps the image file open as long as the bitmap exists.
                 return new Bitmap(img);
             }
-            return new Bitmap(Path.Combine(Path.GetDirectoryName(Assembly.GetEntryAssembly().Location), "apps\\img\\nd.jpg"));
+            return new Bitmap(Path.Combine(Path.GetDirectoryName(Assembly.GetEntryAssembly().Location), "apps", "img", "nd.jpg"));
         }
 
         /// <summary>

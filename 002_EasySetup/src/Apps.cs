@@ -16,12 +16,13 @@ namespace EasySetup
         private static string _appdir = "";
         private static List<string> _categories = new List<string>();
         private static SortedDictionary<string, App> _apps = new SortedDictionary<string, App>();
+        public static IEnumerable<App> All { get { return _apps.Values; } }
 
         public static void Scan()
         {
             // Rebuilds everything from the direct subfolders of apps\. A folder without app.xml is
             // only logged. A missing apps folder throws.
-            _appdir = Path.Combine(Path.GetDirectoryName(Assembly.GetEntryAssembly().Location), "apps\\");
+            _appdir = Path.Combine(Path.GetDirectoryName(Assembly.GetEntryAssembly().Location), "apps");
             _apps.Clear();
             _categories.Clear();
             foreach (string dir in Directory.GetDirectories(_appdir))

@@ -8,7 +8,7 @@ namespace EasySetup
     /// value. Section and key names are case-sensitive. Errors give the default or empty result;
     /// write errors are ignored.
     /// </summary>
-    class clsINI
+    public class clsINI
     {
         //Funzioni
         //Ritorna tutte le chiavi di una sezione

@@ -1,0 +1,19 @@
+using System;
+using System.Windows.Forms;
+
+namespace EasySetup
+{
+    static class Program
+    {
+        [STAThread]
+        static void Main()
+        {
+            Workspace.Default();
+            Workspace.SetCurlture();
+            Apps.Scan();
+            Application.EnableVisualStyles();
+            Application.SetCompatibleTextRenderingDefault(false);
+            Application.Run(new FormMain());
+        }
+    }
+}
