@@ -315,6 +315,7 @@ Partial Public Class FormProceduraGuidata
     End Sub
 
     Private Sub Btn_InviaCfg_Click(sender As Object, e As EventArgs) Handles Btn_InviaCfg.Click
+        If richiedeDispositivo() Then Exit Sub
         Select Case device
             Case 0 : sendModbus(pBar1)
             Case 1 : sendModbusT120(pBar1)
@@ -327,7 +328,8 @@ Partial Public Class FormProceduraGuidata
     Private Sub btnAvanti_Click(sender As Object, e As EventArgs) Handles btnAvanti.Click
         Dim ing As Integer = perModello(10, 13, 16, 19)
         Select Case stato
-            Case 2, 3 : mostraStato(4)
+            Case 2 : leggiDatiDispositivo()
+            Case 3 : mostraStato(4)
             Case 4 : mostraStato(ing)
             Case ing : mostraStato(ing + 1)
             Case ing + 1 : mostraStato(9)
@@ -339,6 +341,7 @@ Partial Public Class FormProceduraGuidata
         Select Case stato
             Case 2 : mostraStato(1)
             Case 3, 4 : mostraStato(2)
+            Case 12, 15, 18, 21 : mostraStato(4)
             Case ing : mostraStato(4)
             Case ing + 1 : mostraStato(ing)
             Case 9 : mostraStato(ing + 1)

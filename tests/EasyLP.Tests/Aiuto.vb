@@ -1,5 +1,3 @@
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 'Chiamate per reflection, stand-in del dispositivo e chiusura dei messaggi modali
 Friend Module Aiuto
     Public Const Porta As String = "/dev/ttyUSB1"
@@ -85,9 +83,12 @@ Friend Class Messaggi
                 Testi.Add(CType(f, EasyLP.frmVisualizzaMessaggio).lblMessaggio.Text)
                 f.Close()
             ElseIf Azione IsNot Nothing AndAlso Not inAzione AndAlso f.Modal Then
+                'fuori dal Tick: un messaggio aperto dall'azione va chiuso dai Tick seguenti
                 inAzione = True
-                Azione(f)
-                inAzione = False
+                f.BeginInvoke(Sub()
+                                  Azione(f)
+                                  inAzione = False
+                              End Sub)
             End If
         Next
     End Sub

@@ -85,7 +85,7 @@ Public Class TestProcedura
                          n += 1
                          If n = 1 Then
                              s.calcEnable = False
-                             s.numOutMin.Value = 12
+                             s.numOutMin.Value = 19
                              s.calcEnable = True
                          Else
                              s.numInizioScala.Value = 10
@@ -129,7 +129,7 @@ Public Class TestProcedura
                          CType(w, EasyLP.frmOffset).numOffset.Value = 2.5D
                          CType(w, EasyLP.frmOffset).btnOutScale.PerformClick()
                      End Sub
-        Clic(f, "btnOffsetT120")
+        Clic(f, "btnCorrezione")
         Assert.Equal(CStr(2.5F), f.txtOffsetT120.Text)
         Assert.Empty(msg.Testi)
     End Sub

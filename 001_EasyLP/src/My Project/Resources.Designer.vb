@@ -177,5 +177,71 @@ Namespace My.Resources
                 Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
+        
+        Friend ReadOnly Property errAggiornamento() As String
+            Get
+                Return ResourceManager.GetString("errAggiornamento", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property errHelp() As String
+            Get
+                Return ResourceManager.GetString("errHelp", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property errUpdateUrl() As String
+            Get
+                Return ResourceManager.GetString("errUpdateUrl", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property msgInfo() As String
+            Get
+                Return ResourceManager.GetString("msgInfo", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property nuovaVersione() As String
+            Get
+                Return ResourceManager.GetString("nuovaVersione", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property versioneAggiornata() As String
+            Get
+                Return ResourceManager.GetString("versioneAggiornata", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property ricercaFallita() As String
+            Get
+                Return ResourceManager.GetString("ricercaFallita", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property serveDispositivo() As String
+            Get
+                Return ResourceManager.GetString("serveDispositivo", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property erroreLettura() As String
+            Get
+                Return ResourceManager.GetString("erroreLettura", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property uscitaAutomatica() As String
+            Get
+                Return ResourceManager.GetString("uscitaAutomatica", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property uscitaManuale() As String
+            Get
+                Return ResourceManager.GetString("uscitaManuale", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace
