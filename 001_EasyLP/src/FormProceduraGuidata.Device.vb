@@ -162,15 +162,6 @@ Partial Public Class FormProceduraGuidata
         mostraStato(perModello(10, 13, 16, 19))
     End Sub
 
-    Private Sub btnSendS311A_Click(sender As Object, e As EventArgs) Handles btnSendS311A.Click
-        If richiedeDispositivo() Then Return
-        Select Case device
-            Case 0 : sendModbus(pBar3)
-            Case 1 : sendModbusT120(pBar3)
-            Case 2 : sendModbusK120(pBar3)
-            Case Else : sendModbusK121(pBar3)
-        End Select
-    End Sub
 #End Region
 
 #Region "Test"

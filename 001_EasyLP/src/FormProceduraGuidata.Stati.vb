@@ -314,13 +314,14 @@ Partial Public Class FormProceduraGuidata
         End Select
     End Sub
 
-    Private Sub Btn_InviaCfg_Click(sender As Object, e As EventArgs) Handles Btn_InviaCfg.Click
+    Private Sub Btn_InviaCfg_Click(sender As Object, e As EventArgs) Handles Btn_InviaCfg.Click, btnSendS311A.Click
         If richiedeDispositivo() Then Exit Sub
+        Dim pb As ProgressBar = If(sender Is btnSendS311A, pBar3, pBar1)
         Select Case device
-            Case 0 : sendModbus(pBar1)
-            Case 1 : sendModbusT120(pBar1)
-            Case 2 : sendModbusK120(pBar1)
-            Case Else : sendModbusK121(pBar1)
+            Case 0 : sendModbus(pb)
+            Case 1 : sendModbusT120(pb)
+            Case 2 : sendModbusK120(pb)
+            Case Else : sendModbusK121(pb)
         End Select
     End Sub
 

@@ -50,9 +50,10 @@ Public Class DispositivoTests
             Clic(f, "btnOffline")
             Assert.Equal(4, Campo(f, "stato"))
             Clic(f, "btnNuovaCfg")
-            For Each b In {"Btn_InviaCfg", "btnSendS311A", "btnModCfg", "btnTestCfg", "btnRicercaAut"}
+            For Each b In {"Btn_InviaCfg", "btnModCfg", "btnTestCfg", "btnRicercaAut"}
                 Clic(f, b)
             Next
+            Chiama(f, "Btn_InviaCfg_Click", f.btnSendS311A, EventArgs.Empty)
             Assert.Equal(Enumerable.Repeat(Testo("serveDispositivo"), 5), msg.Testi)
             Assert.False(dev.Dump().ContainsKey(64))
         End Using
