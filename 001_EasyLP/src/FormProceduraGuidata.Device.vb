@@ -34,7 +34,6 @@ Partial Public Class FormProceduraGuidata
     End Sub
 
     Private Sub btnRicercaAut_Click(sender As Object, e As EventArgs) Handles btnRicercaAut.Click
-        If richiedeDispositivo() Then Return
         ricautComs = IO.Ports.SerialPort.GetPortNames()
         ricautInd = 0
         pBarRicercaAut.Value = 0

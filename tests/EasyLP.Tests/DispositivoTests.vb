@@ -50,12 +50,18 @@ Public Class DispositivoTests
             Clic(f, "btnOffline")
             Assert.Equal(4, Campo(f, "stato"))
             Clic(f, "btnNuovaCfg")
-            For Each b In {"Btn_InviaCfg", "btnModCfg", "btnTestCfg", "btnRicercaAut"}
+            For Each b In {"Btn_InviaCfg", "btnModCfg", "btnTestCfg"}
                 Clic(f, b)
             Next
             Chiama(f, "Btn_InviaCfg_Click", f.btnSendS311A, EventArgs.Empty)
-            Assert.Equal(Enumerable.Repeat(Testo("serveDispositivo"), 5), msg.Testi)
+            Assert.Equal(Enumerable.Repeat(Testo("serveDispositivo"), 4), msg.Testi)
             Assert.False(dev.Dump().ContainsKey(64))
+            'la ricerca automatica dalla pagina di connessione esce dall'offline
+            Clic(f, "btnIndietro")
+            Clic(f, "btnIndietro")
+            Ricerca(f)
+            Assert.Equal(3, Campo(f, "stato"))
+            Assert.False(Campo(f, "offline"))
         End Using
     End Sub
 
