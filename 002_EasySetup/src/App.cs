@@ -161,6 +161,7 @@ namespace EasySetup
                     ininame = Path.Combine(ininame, "Contoso");
                     ininame = Path.Combine(ininame, exedirectory);
                     ininame = Path.Combine(ininame, exefile);
+                    Directory.CreateDirectory(Path.GetDirectoryName(ininame));
                     clsINI.INI_SCRIVI(ininame, "GENERAL", "LANGUAGE", Workspace.IsEnglish ? "en" : "it");
 
                 }

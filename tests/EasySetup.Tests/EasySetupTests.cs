@@ -99,13 +99,13 @@ public class EasySetupTests : IDisposable
     [Fact]
     public void LanguageGoesToEachToolAndTheList()
     {
-        Directory.CreateDirectory(Home);
-        Tool("L", "Tools", 1, "l.exe", "ini|EasySetupTests|t.ini", "1");
+        // the ini tool's folder does not exist yet, as before a tool's first run
+        Tool("L", "Tools", 1, "l.exe", "ini|" + Path.Combine("EasySetupTests", "i") + "|t.ini", "1");
         Workspace.SwitchENG();
         Apps.Scan();
         Apps.All.Single().SwitchLanguage();
         new App { ini = "xml|EasySetupTests\\x|x|1" }.SwitchLanguage();
-        Assert.Equal("en", clsINI.INI_LEGGI(Path.Combine(Home, "t.ini"), "GENERAL", "LANGUAGE", ""));
+        Assert.Equal("en", clsINI.INI_LEGGI(Path.Combine(Home, "i", "t.ini"), "GENERAL", "LANGUAGE", ""));
         Assert.Contains("en-GB", File.ReadAllText(Path.Combine(Home, "x", "Workspace.xml")));
         var combo = new ComboBox();
         Apps.UpdateTree(new TreeView(), combo);
