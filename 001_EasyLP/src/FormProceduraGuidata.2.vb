@@ -251,6 +251,11 @@ Partial Public Class FormProceduraGuidata
             dati(0) = dati(7)
             result = mRtu.Write_Multiple_Register(263, 1, dati)
             pBar1.Value = 50
+            If result.Length = 0 Then
+                endSendModbusErr(Nothing, sh)
+                sendModbus = False
+                Exit Function
+            End If
 
             If Not downloadFile(fn, pBar1) Then
                 endSendModbusErrFile(Nothing, sh, fn)

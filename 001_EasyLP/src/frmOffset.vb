@@ -138,6 +138,7 @@ Public Class frmOffset
             Timer1.Start()
 
         Catch ex As Exception
+            If mSer.Serial_isOpen() Then mSer.Serial_Close()
             visualizzaMsg(My.Resources.errReadRRtd)
             DialogResult = DialogResult.Cancel
             Me.Hide()
@@ -208,6 +209,7 @@ Public Class frmOffset
             mSer.Serial_Close()
 
         Catch ex As Exception
+            If mSer.Serial_isOpen() Then mSer.Serial_Close()
         End Try
     End Sub
 

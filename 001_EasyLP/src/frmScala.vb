@@ -17,11 +17,11 @@ Public Class frmScala
 
 
         ' NumericUpDown.Value throws when outside Minimum..Maximum, so both inputs are clamped to
-        ' the new limits first.
-        If inizioScala < scalaMin Then inizioScala = scalaMin
-        If inizioScala > scalaMax Then inizioScala = scalaMax
-        If fineScala < scalaMin Then fineScala = scalaMin
-        If fineScala > scalaMax Then fineScala = scalaMax
+        ' the new limits first, as the controls hold them (Decimal).
+        If inizioScala < numInizioScala.Minimum Then inizioScala = numInizioScala.Minimum
+        If inizioScala > numInizioScala.Maximum Then inizioScala = numInizioScala.Maximum
+        If fineScala < numFondoScala.Minimum Then fineScala = numFondoScala.Minimum
+        If fineScala > numFondoScala.Maximum Then fineScala = numFondoScala.Maximum
 
 
         ' Setting Value raises ValueChanged. With calcEnable False, calc returns True without
@@ -123,6 +123,7 @@ Public Class frmScala
 
         Dim p = New frmVisualizzaMessaggio(0, s, Me.Location, Me.Size)
         p.ShowDialog()
+        p.Dispose()
     End Sub
 
 End Class

@@ -12,6 +12,7 @@ Public Class ucPunto
         AddHandler Me.lblX.MouseClick, AddressOf Me.ucPunto_MouseClick
         ' The labels cover the control, so their clicks are routed here to raise selezionato too.
         AddHandler Me.lblY.MouseClick, AddressOf Me.ucPunto_MouseClick
+        AddHandler Me.lblseg.MouseClick, AddressOf Me.ucPunto_MouseClick
         Me.x = xx
         Me.y = yy
         Me.ncifrex = ncx

@@ -1,9 +1,12 @@
 # Stand-in for the converter on RS485: a Modbus RTU slave (address 1) on a pty linked as PORT.
 # Usage: python3 device.py PORT DUMPFILE [ADDR=VALUE ...]; dumps the registers as JSON after every write.
+# ADDR=- is a register this device lacks: a request that touches it gets exception 2 (illegal address).
 import json, os, select, signal, struct, sys, tty
 
 port, dump = sys.argv[1], sys.argv[2]
-regs = {int(a, 0): int(v, 0) & 0xFFFF for a, v in (x.split('=') for x in sys.argv[3:])}
+args = [x.split('=') for x in sys.argv[3:]]
+regs = {int(a, 0): int(v, 0) & 0xFFFF for a, v in args if v != '-'}
+absent = {int(a, 0) for a, v in args if v == '-'}
 
 
 def crc(b):
@@ -28,6 +31,8 @@ def answer(f):
         a, n = struct.unpack('>HH', f[2:6])
         if not 1 <= n <= 125 or a + n > 65536 or fc == 16 and f[6] != 2 * n:
             return bytes([1, fc | 0x80, 3])
+        if absent & set(range(a, a + n)):
+            return bytes([1, fc | 0x80, 2])
         if fc == 3:
             return bytes([1, 3, 2 * n]) + b''.join(struct.pack('>H', regs.get(a + i, 0)) for i in range(n))
         for i in range(n):
@@ -36,6 +41,8 @@ def answer(f):
         return f[:6]
     if fc == 6:
         a, v = struct.unpack('>HH', f[2:6])
+        if a in absent:
+            return bytes([1, fc | 0x80, 2])
         regs[a] = v
         save()
         return f[:6]

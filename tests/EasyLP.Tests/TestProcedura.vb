@@ -69,11 +69,15 @@ Public Class TestProcedura
         End Using
     End Sub
 
-    <Fact>
-    Sub InviaSenzaDispositivo()
-        Dim f = Nuova(0)
-        Clic(f, "Btn_InviaCfg")
-        Assert.Equal({Testo("sendErr")}, msg.Testi)
+    'senza dispositivo, o con un T121 che rifiuta il registro 263: errore, e nessun riavvio
+    <Theory, InlineData(False), InlineData(True)>
+    Sub InviaSenzaDispositivo(senza263 As Boolean)
+        Using dev = If(senza263, New Dispositivo("263=-"), Nothing)
+            Dim f = Nuova(0)
+            Clic(f, "Btn_InviaCfg")
+            Assert.Equal({Testo("sendErr")}, msg.Testi)
+            If senza263 Then Assert.False(dev.Dump().ContainsKey(&H1B))
+        End Using
     End Sub
 
     <Fact>
@@ -113,12 +117,18 @@ Public Class TestProcedura
         End Using
     End Sub
 
-    <Fact>
-    Sub OffsetRTDSenzaRisposta()
-        Dim f = Nuova(0)
-        Clic(f, "btnCorrezione")
-        Assert.Equal({Testo("ccRTD"), Testo("errReadRRtd")}, msg.Testi)
-        Assert.Equal("0", f.txtOffset.Text)
+    'senza dispositivo, o con uno che non risponde alla lettura di 18: la porta resta chiusa
+    <Theory, InlineData(False), InlineData(True)>
+    Sub OffsetRTDSenzaRisposta(senza18 As Boolean)
+        Using dev = If(senza18, New Dispositivo("18=-"), Nothing)
+            Dim f = Nuova(0)
+            Dim o As EasyLP.frmOffset = Nothing
+            msg.Azione = Sub(w) o = CType(w, EasyLP.frmOffset)
+            Clic(f, "btnCorrezione")
+            Assert.Equal({Testo("ccRTD"), Testo("errReadRRtd")}, msg.Testi)
+            Assert.Equal("0", f.txtOffset.Text)
+            If senza18 Then Assert.False(Campo(o, "mSer").Serial_isOpen())
+        End Using
     End Sub
 
     <Fact>
@@ -240,6 +250,9 @@ Public Class TestProcedura
     Sub LimitiScala()
         Dim s As New EasyLP.frmScala("°C", -500, 900, 1, -200, 850)
         Assert.Equal({-200D, 850D}, {s.numInizioScala.Value, s.numFondoScala.Value})
+        'limiti Single non esatti in binario: i valori fuori restano entro i limiti Decimal
+        Dim d As New EasyLP.frmScala("°C", -5, 5, 1, -0.1F, 0.1F)
+        Assert.Equal({-0.1D, 0.1D}, {d.numInizioScala.Value, d.numFondoScala.Value})
         s.numInizioScala.Value = 0
         s.numFondoScala.Value = 100
         s.numOutMin.Value = 8
