@@ -89,7 +89,7 @@ namespace EasySetup
                 }
                 catch (Exception ex)
                 {
-                    Logger.Add(LogLevel.Error, "ERROR LOADING ASSEMBLY: " + id + ", " + exe.Split('|')[1], ex);
+                    Logger.Add(LogLevel.Error, "ERROR LOADING ASSEMBLY: " + id + ", " + exe.Substring(exe.IndexOf('|') + 1), ex);
                     _assembly_loaded = false;
                     MessageBox.Show(Properties.Resources.ERRRO_INIT_EXE, name);
                     return false;
@@ -120,10 +120,10 @@ namespace EasySetup
                 Process[] procs = Process.GetProcesses();
                 foreach (var p in procs)
                 {
-                    // Case-insensitive substring match. ProcessName has no extension, so the test
-                    // without ".exe" is the one that matches: "tool.exe" matches the processes
-                    // "tool" and "toolbox".
-                    if (p.ProcessName.ToLower().Contains(process.ToLower()) || p.ProcessName.ToLower().Contains(process.ToLower().Replace(".exe","")))
+                    // Case-insensitive whole-name match. ProcessName has no extension, so the test
+                    // without ".exe" is the one that matches: "tool.exe" matches the process
+                    // "tool", not "toolbox".
+                    if (p.ProcessName.ToLower() == process.ToLower() || p.ProcessName.ToLower() == process.ToLower().Replace(".exe",""))
                     {
                         i++;
                     }

@@ -123,7 +123,7 @@ namespace EasySetup
             }
             else
             {
-                app.version += "ver.";
+                app.version = "ver. " + app.version;
             }
             return app;
         }

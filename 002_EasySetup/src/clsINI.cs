@@ -101,10 +101,7 @@ namespace EasySetup
                     {
                         //Estrae il nome della sezione
                         string strNomeSezione = getSezione(strLinea);
-                        if (strNomeSezione == SectionName)
-                        {
-                            bolCercato = true;
-                        }
+                        bolCercato = strNomeSezione == SectionName;
                     }
 
                     //La sezione è stata trovata

@@ -143,6 +143,7 @@ public class EasySetupTests : IDisposable
         Assert.Equal(new[] { "k", "j" }, clsINI.INI_LEGGI(f, "A"));
         Assert.Equal("9", clsINI.INI_LEGGI(f, "B", "z", "d"));
         Assert.Equal("d", clsINI.INI_LEGGI(f, "A", "q", "d"));
+        Assert.Equal("d", clsINI.INI_LEGGI(f, "A", "z", "d"));
         Assert.False(Directory.Exists(Path.Combine(Home, "no")));
     }
 
