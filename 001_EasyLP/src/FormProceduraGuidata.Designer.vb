@@ -29,7 +29,7 @@ Partial Class FormProceduraGuidata
 		VerificaAggiornamentoToolStripMenuItem = New ToolStripMenuItem()
 		TabControl1 = New TabControl()
 		TabPage1 = New DratefenTabPage()
-		LabeltITOLO = New Label()
+		LabelTitolo = New Label()
 		btnT121 = New Button()
 		btnT120 = New Button()
 		btnK120RTD = New Button()
@@ -162,7 +162,7 @@ Partial Class FormProceduraGuidata
 		lblAutManTT120 = New Label()
 		Label87 = New Label()
 		lblSensoreTT120 = New Label()
-		lblInizioSCalaTT120 = New Label()
+		lblInizioScalaTT120 = New Label()
 		lblFineScalaTT120 = New Label()
 		lblNfiliTT120 = New Label()
 		lblUscitaTT120 = New Label()
@@ -173,7 +173,7 @@ Partial Class FormProceduraGuidata
 		pnlFlag9T120 = New Panel()
 		pnlFlag10T120 = New Panel()
 		pnlFlag11T120 = New Panel()
-		pnlFLag12T120 = New Panel()
+		pnlFlag12T120 = New Panel()
 		Label131 = New Label()
 		TabPage16 = New DratefenTabPage()
 		cmbSensoreK120 = New ComboBox()
@@ -328,14 +328,14 @@ Partial Class FormProceduraGuidata
 		'
 		'TabPage1
 		'
-		TabPage1.Controls.AddRange(New Control() {LabeltITOLO, btnT121, btnT120, btnK120RTD, btnK121})
+		TabPage1.Controls.AddRange(New Control() {LabelTitolo, btnT121, btnT120, btnK120RTD, btnK121})
 		'
-		'LabeltITOLO
+		'LabelTitolo
 		'
-		LabeltITOLO.AutoSize = True
-		LabeltITOLO.Font = New Font("Microsoft Sans Serif", 14.25!, FontStyle.Bold)
-		LabeltITOLO.Location = New Point(20, 20)
-		resources.ApplyResources(LabeltITOLO, "LabeltITOLO")
+		LabelTitolo.AutoSize = True
+		LabelTitolo.Font = New Font("Microsoft Sans Serif", 14.25!, FontStyle.Bold)
+		LabelTitolo.Location = New Point(20, 20)
+		resources.ApplyResources(LabelTitolo, "LabelTitolo")
 		'
 		'btnT121
 		'
@@ -974,7 +974,7 @@ Partial Class FormProceduraGuidata
 		'
 		'TabPage15
 		'
-		TabPage15.Controls.AddRange(New Control() {Label127, txtMisuraTT120, txtUscitamATT120, txtUscitaPercTT120, lblUnitaMisuraTT120, pBarT120, cmbUnitaMisuraTT120, pnlTT120, Label87, lblSensoreTT120, lblInizioSCalaTT120, lblFineScalaTT120, lblNfiliTT120, lblUscitaTT120, lblFiltroTT120, pnlFlagInternoT120, pnlFlag3T120, pnlFlag8T120, pnlFlag9T120, pnlFlag10T120, pnlFlag11T120, pnlFLag12T120, Label131})
+		TabPage15.Controls.AddRange(New Control() {Label127, txtMisuraTT120, txtUscitamATT120, txtUscitaPercTT120, lblUnitaMisuraTT120, pBarT120, cmbUnitaMisuraTT120, pnlTT120, Label87, lblSensoreTT120, lblInizioScalaTT120, lblFineScalaTT120, lblNfiliTT120, lblUscitaTT120, lblFiltroTT120, pnlFlagInternoT120, pnlFlag3T120, pnlFlag8T120, pnlFlag9T120, pnlFlag10T120, pnlFlag11T120, pnlFlag12T120, Label131})
 		'
 		'Label127
 		'
@@ -1034,9 +1034,9 @@ Partial Class FormProceduraGuidata
 		'
 		lblSensoreTT120.Location = New Point(400, 45)
 		'
-		'lblInizioSCalaTT120
+		'lblInizioScalaTT120
 		'
-		lblInizioSCalaTT120.Location = New Point(400, 70)
+		lblInizioScalaTT120.Location = New Point(400, 70)
 		'
 		'lblFineScalaTT120
 		'
@@ -1090,11 +1090,11 @@ Partial Class FormProceduraGuidata
 		pnlFlag11T120.Location = New Point(620, 90)
 		pnlFlag11T120.Size = New Size(10, 10)
 		'
-		'pnlFLag12T120
+		'pnlFlag12T120
 		'
-		pnlFLag12T120.BackColor = Color.DimGray
-		pnlFLag12T120.Location = New Point(620, 103)
-		pnlFLag12T120.Size = New Size(10, 10)
+		pnlFlag12T120.BackColor = Color.DimGray
+		pnlFlag12T120.Location = New Point(620, 103)
+		pnlFlag12T120.Size = New Size(10, 10)
 		'
 		'Label131
 		'

@@ -170,7 +170,7 @@ Partial Public Class FormProceduraGuidata
 
     Private Function spie() As Panel()
         Return perModello(Of Panel())({pnlFlagInterno, pnlFlag3, pnlFlag8, pnlFlag9, pnlFlag10, pnlFlag11, pnlFlag12, pnlFlag14, pnlFlag15},
-            {pnlFlagInternoT120, pnlFlag3T120, pnlFlag8T120, pnlFlag9T120, pnlFlag10T120, pnlFlag11T120, pnlFLag12T120},
+            {pnlFlagInternoT120, pnlFlag3T120, pnlFlag8T120, pnlFlag9T120, pnlFlag10T120, pnlFlag11T120, pnlFlag12T120},
             {pnlFlagInternoTK120, pnlFlag3TK120, pnlFlag8TK120, pnlFlag9TK120, pnlFlag10TK120, pnlFlag11TK120, pnlFlag12TK120},
             {pnlFlagInternoK121, pnlFlag3K121, pnlFlag8K121, pnlFlag9K121, pnlFlag10K121, pnlFlag11K121, pnlFlag12K121, pnlFlag14K121, pnlFlag15K121})
     End Function
@@ -186,7 +186,7 @@ Partial Public Class FormProceduraGuidata
     Private Sub btnTestCfg_Click(sender As Object, e As EventArgs) Handles btnTestCfg.Click
         If richiedeDispositivo() Then Return
         Dim l() As Label = perModello(Of Label())({lblTestSensore, lblTestInizioScala, lblTestFondoScala, lblTestNfili, lblTestUscita, lblTestFiltro},
-            {lblSensoreTT120, lblInizioSCalaTT120, lblFineScalaTT120, lblNfiliTT120, lblUscitaTT120, lblFiltroTT120},
+            {lblSensoreTT120, lblInizioScalaTT120, lblFineScalaTT120, lblNfiliTT120, lblUscitaTT120, lblFiltroTT120},
             {lblSensoreTK120, lblInizioScalaTK120, lblFineScalaTK120, lblNfiliTK120, lblUscitaTK120, lblFiltroTK120},
             {lblTestSensoreK121, lblTestInizioScalaK121, lblTestFondoScalaK121, lblTestNfiliK121, lblTestUscitaK121, lblTestFiltroK121})
         Dim v() As Control = perModello(Of Control())({Inpt_type, txtInizioScala, txtFondoScala, cmbNfili, cmbOutInv, cmbFilter},

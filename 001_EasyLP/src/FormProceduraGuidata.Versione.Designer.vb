@@ -43,7 +43,7 @@ Partial Class FormProceduraGuidata
     Friend WithEvents Label239 As Label
     Friend WithEvents Label240 As Label
     Friend WithEvents Timer5 As Timer
-    Friend WithEvents LabeltITOLO As Label
+    Friend WithEvents LabelTitolo As Label
     Friend WithEvents Label_version As Label
     Friend WithEvents btnLinK121 As Button
     Friend WithEvents btnLinT121 As Button

@@ -122,7 +122,7 @@ Partial Public Class FormProceduraGuidata
     Friend WithEvents pnlFlag10T120 As System.Windows.Forms.Panel
     Friend WithEvents Label137 As System.Windows.Forms.Label
     Friend WithEvents pnlFlag11T120 As System.Windows.Forms.Panel
-    Friend WithEvents pnlFLag12T120 As System.Windows.Forms.Panel
+    Friend WithEvents pnlFlag12T120 As System.Windows.Forms.Panel
     Friend WithEvents pnlFlag9T120 As System.Windows.Forms.Panel
     Friend WithEvents Label138 As System.Windows.Forms.Label
     Friend WithEvents pBarT120 As System.Windows.Forms.ProgressBar
@@ -130,7 +130,7 @@ Partial Public Class FormProceduraGuidata
     Friend WithEvents lblUscitaTT120 As System.Windows.Forms.Label
     Friend WithEvents lblNfiliTT120 As System.Windows.Forms.Label
     Friend WithEvents lblFineScalaTT120 As System.Windows.Forms.Label
-    Friend WithEvents lblInizioSCalaTT120 As System.Windows.Forms.Label
+    Friend WithEvents lblInizioScalaTT120 As System.Windows.Forms.Label
     Friend WithEvents lblSensoreTT120 As System.Windows.Forms.Label
     Friend WithEvents cmbUnitaMisuraTT120 As System.Windows.Forms.ComboBox
     Friend WithEvents pnlTT120 As System.Windows.Forms.Panel
