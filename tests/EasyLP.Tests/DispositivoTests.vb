@@ -1,4 +1,4 @@
-'I lavori dell'issue 4 (ricerca, offline, rilettura, test, report) con lo stand-in, poi le regole
+'Ricerca, offline, rilettura, test e report con lo stand-in del dispositivo, poi le regole
 Public Class DispositivoTests
     Implements IDisposable
     ReadOnly msg As New Messaggi

@@ -1,4 +1,4 @@
-'I lavori dell'issue 5 (linearizzazione, lingua, guida, informazioni, aggiornamenti, esci), poi le regole
+'Linearizzazione, lingua, guida, informazioni, aggiornamenti ed esci, poi le regole
 Public Class MenuTests
     Implements IDisposable
     ReadOnly msg As New Messaggi

@@ -1,4 +1,4 @@
-'I lavori dell'issue 3 attraverso FormProceduraGuidata e lo stand-in del dispositivo, poi le regole
+'La procedura (configurazione, file, invio, scala, offset, navigazione) attraverso FormProceduraGuidata e lo stand-in del dispositivo, poi le regole
 Public Class TestProcedura
     Implements IDisposable
     Dim msg As Messaggi
