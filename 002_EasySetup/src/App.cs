@@ -50,8 +50,7 @@ namespace EasySetup
         public static Version EngineVersion()
         {
             string[] arry = App.EngineVersionString().Split('.');
-            Version ver = new Version(Convert.ToInt16(arry[0]), Convert.ToInt16(arry[1]), Convert.ToInt16(arry[2]), Convert.ToInt16(arry[3]));
-            return ver;
+            return new Version(Convert.ToInt16(arry[0]), Convert.ToInt16(arry[1]), Convert.ToInt16(arry[2]), Convert.ToInt16(arry[3]));
         }
 
         public bool Start()
@@ -77,8 +76,7 @@ namespace EasySetup
                     // again.
                     _assembly_loaded = true;
                     assembly = Assembly.LoadFrom(exe.Split('|')[0]);
-                    string t = exe.Split('|')[1];
-                    type = assembly.GetType(t);
+                    type = assembly.GetType(exe.Split('|')[1]);
                     // The type needs a public parameterless constructor and must derive from Form,
                     // or the cast throws and the catch handles it.
                     instanceOfMyType = Activator.CreateInstance(type);
@@ -117,8 +115,7 @@ namespace EasySetup
             if (exe.EndsWith(".exe"))
             {
                 int i = 0;
-                Process[] procs = Process.GetProcesses();
-                foreach (var p in procs)
+                foreach (var p in Process.GetProcesses())
                 {
                     // Case-insensitive whole-name match. ProcessName has no extension, so the test
                     // without ".exe" is the one that matches: "tool.exe" matches the process

@@ -136,8 +136,7 @@ namespace EasySetup
             // ']' throws, and the caller's catch returns its default.
             int start = s.IndexOf("[");
             int end = s.IndexOf("]");
-            string tmp = s.Substring(start + 1, end - start - 1);
-            return tmp;
+            return s.Substring(start + 1, end - start - 1);
         }
 
         //Estrae la chiave dalla stringa passata se c'è un segno =
@@ -145,8 +144,7 @@ namespace EasySetup
         {
             // Everything before the first '=', trimmed: "LANGUAGE = en" gives "LANGUAGE".
             int index = s.IndexOf("=");
-            string tmp = s.Substring(0, index).Trim();
-            return tmp;
+            return s.Substring(0, index).Trim();
         }
 
         //Estrae il valore dalla stringa passata se c'è un segno =
@@ -154,8 +152,7 @@ namespace EasySetup
         {
             // Everything after the first '=', trimmed: "k=a=b" gives "a=b".
             int index = s.IndexOf("=");
-            string tmp = s.Substring(index + 1).Trim();
-            return tmp;
+            return s.Substring(index + 1).Trim();
         }
 
         //**********************
@@ -163,23 +160,17 @@ namespace EasySetup
         //**********************
         public static string[] INI_LEGGI(string pstrFile, string pstrSezione)
         {
-            string strFile = pstrFile;
-            string[] strRetVal = INIRead(strFile, pstrSezione);
-            return strRetVal;
+            return INIRead(pstrFile, pstrSezione);
         }
 
         public static void INI_SCRIVI(string pstrfile, string pstrSezione, string pstrChiave, string pstrValore)
         {
-            string strFile = pstrfile;
-            INIWrite(strFile, pstrSezione, pstrChiave, pstrValore);
+            INIWrite(pstrfile, pstrSezione, pstrChiave, pstrValore);
         }
 
         public static string INI_LEGGI(string pstrFile, string pstrSezione, string pstrChiave, string pstrDefault)
         {
-            string strFile = pstrFile;
-            string strRetVal = "";
-            strRetVal = INIRead(strFile, pstrSezione, pstrChiave, pstrDefault);
-            return strRetVal;
+            return INIRead(pstrFile, pstrSezione, pstrChiave, pstrDefault);
         }
 
         /// <summary>
@@ -250,8 +241,7 @@ namespace EasySetup
                                 {
                                     lines[j] = lines[j - 1];
                                 }
-                                string kv = KeyName + "=" + TheValue;
-                                lines[i] = kv;
+                                lines[i] = KeyName + "=" + TheValue;
                                 File.WriteAllLines(INIPath, lines);
                                 return;
                             }
@@ -262,8 +252,7 @@ namespace EasySetup
                                 string strChiave = getKey(strLinea);
                                 if (strChiave.Equals(KeyName))
                                 {
-                                    string kv = KeyName + "=" + TheValue;
-                                    lines[i] = kv;
+                                    lines[i] = KeyName + "=" + TheValue;
                                     File.WriteAllLines(INIPath, lines);
                                     return;
                                 }
