@@ -75,13 +75,9 @@ Public Class frmOffset
     ''' &amp;H0000.
     ''' </summary>
     Public Shared Sub setFloat(ByRef reply() As Integer, ByVal ind As Integer, ByVal s As Single)
-        Dim m() As Byte
-
-        m = System.BitConverter.GetBytes(s)
-        reply(ind + 1) = CInt(m(1)) * &H100 + CInt(m(0))
-        reply(ind + 0) = CInt(m(3)) * &H100 + CInt(m(2))
-
-        Return
+        Dim m() As Byte = System.BitConverter.GetBytes(s)
+        reply(ind + 1) = m(1) * &H100 + m(0)
+        reply(ind) = m(3) * &H100 + m(2)
     End Sub
 
     ''' <summary>
@@ -89,18 +85,14 @@ Public Class frmOffset
     ''' must keep the same word order.
     ''' </summary>
     Public Shared Function getFloat(ByRef reply() As Integer, ByVal ind As Integer) As Single
-        Dim m() As Byte
-        Dim s As Single
-
-        ReDim m(3)
+        Dim m(3) As Byte
 
         m(1) = reply(ind + 1) \ &H100
         m(0) = reply(ind + 1) Mod &H100
-        m(3) = reply(ind + 0) \ &H100
-        m(2) = reply(ind + 0) Mod &H100
+        m(3) = reply(ind) \ &H100
+        m(2) = reply(ind) Mod &H100
 
-        s = System.BitConverter.ToSingle(m, 0)
-        Return s
+        Return System.BitConverter.ToSingle(m, 0)
     End Function
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
@@ -120,8 +112,7 @@ Public Class frmOffset
             mModbus.nRetry = 3
             mModbus.Timeout = 300
 
-            Dim reply(-1) As Integer
-            reply = mModbus.Read_Holding_Registers(18, 2)
+            Dim reply() As Integer = mModbus.Read_Holding_Registers(18, 2)
             Dim val As Single = getFloat(reply, 0)
             ' The device value is clamped for the same reason as in the constructor.
             If val < numOffset.Minimum Then
@@ -172,10 +163,9 @@ Public Class frmOffset
 
             Dim dato(1) As Integer
             setFloat(dato, 0, 0)
-            Dim reply(-1) As Byte
             ' Writes 0.0 into registers 41-42. Errors are swallowed, so polling starts even if
             ' zeroing failed.
-            reply = mModbus.Write_Multiple_Register(41, 2, dato)
+            mModbus.Write_Multiple_Register(41, 2, dato)
 
             mSer.Serial_Close()
 
@@ -196,8 +186,7 @@ Public Class frmOffset
             mModbus.nRetry = 3
             mModbus.Timeout = 300
 
-            Dim reply(-1) As Integer
-            reply = mModbus.Read_Holding_Registers(18, 2)
+            Dim reply() As Integer = mModbus.Read_Holding_Registers(18, 2)
             Dim val As Single = getFloat(reply, 0)
             If val < numOffset.Minimum Then
                 val = numOffset.Minimum
