@@ -4,32 +4,10 @@ Imports Controlli
 Partial Public Class FormProceduraGuidata
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' The DesignerGenerated attribute has two effects. If the class declares no constructor, the
-    ''' Visual Basic compiler supplies one that calls InitializeComponent; a hand-written Sub New
-    ''' has to call it itself. The Windows Forms designer also rewrites the WithEvents control list
-    ''' below whenever the form is saved in it, so hand edits to those declarations can be lost.
-    ''' inifile is Public, so code anywhere can replace it, and it is Nothing until something
-    ''' assigns it.
-    ''' </summary>
     Public inifile As String
-    ''' <summary>
-    ''' mCom and mRtu are Nothing until assigned. Any member access on either before that throws
-    ''' NullReferenceException, so every use has to come after their creation.
-    ''' </summary>
     Private mCom As clsSeriale
     Private mRtu As clsModbus
-    ''' <summary>
-    ''' tabs, ricautComs, sensorsValue, sensorsValueK121 and snc are declared without bounds, so
-    ''' each is Nothing rather than an empty array until ReDim or assignment. Reading Length or
-    ''' looping with For Each before then throws, and UBound or LBound on them throws as well.
-    ''' </summary>
     Private tabs() As TabPage
-    ''' <summary>
-    ''' Integer fields here start at 0, and offline starts at False. Code that reads one before its
-    ''' first assignment sees 0 or False as if it were a real value, with no way to tell "never set"
-    ''' from "set to zero".
-    ''' </summary>
     Private stato As Integer
     Private ricautComs() As String
     Private sezMain As String
@@ -37,18 +15,11 @@ Partial Public Class FormProceduraGuidata
     Private wkdir As String
 
     Private offline As Boolean
-    ''' <summary>
-    ''' outpVal is a Double and starts at 0.0 until assigned.
-    ''' </summary>
     Private outpVal As Double
     Private cult As String
     Private sensorsValue() As Integer
     Private sensorsValueK121() As Integer
 
-    ''' <summary>
-    ''' In VB.NET, "fw, newfw As Integer" makes both variables Integer, not only the last one. The
-    ''' same holds for lastunit and lastunitK121.
-    ''' </summary>
     Private fw, newfw As Integer
     Private fw_old_connect As Integer
     Private oldts As Integer
