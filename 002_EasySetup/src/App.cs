@@ -21,7 +21,7 @@ namespace EasySetup
         /// order to show in list
         /// </summary>
         public int order { get; set; }
-        public string categrory { get; set; }
+        public string category { get; set; }
         public string name { get; set; }
         public string version { get; set; }
         public string description { get; set; }
@@ -64,7 +64,7 @@ namespace EasySetup
                 }
                 catch
                 {
-                    MessageBox.Show(Properties.Resources.ERRRO_INIT_EXE, name);
+                    MessageBox.Show(Properties.Resources.ERROR_INIT_EXE, name);
                     return false;
                 }
             }
@@ -89,7 +89,7 @@ namespace EasySetup
                 {
                     Logger.Add(LogLevel.Error, "ERROR LOADING ASSEMBLY: " + id + ", " + exe.Substring(exe.IndexOf('|') + 1), ex);
                     _assembly_loaded = false;
-                    MessageBox.Show(Properties.Resources.ERRRO_INIT_EXE, name);
+                    MessageBox.Show(Properties.Resources.ERROR_INIT_EXE, name);
                     return false;
                 }
             }

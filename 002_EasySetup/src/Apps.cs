@@ -33,12 +33,12 @@ namespace EasySetup
                     // The key is "category.order". The same category and order twice makes Add
                     // throw and stops the scan. Keys compare as strings, so "Tools.10" sorts
                     // before "Tools.2".
-                    _apps.Add(string.Format("{0}.{1}", app.categrory, app.order), app);
-                    if (!_categories.Contains(app.categrory))
+                    _apps.Add(string.Format("{0}.{1}", app.category, app.order), app);
+                    if (!_categories.Contains(app.category))
                     {
-                        _categories.Add(app.categrory);
+                        _categories.Add(app.category);
                     }
-                    Logger.Add(LogLevel.Debug, "APP: " + app.id + ", CATEGORY: " + app.categrory, null);
+                    Logger.Add(LogLevel.Debug, "APP: " + app.id + ", CATEGORY: " + app.category, null);
                 }
                 else
                 {
@@ -79,16 +79,16 @@ namespace EasySetup
 
             
             // Texts are picked at scan time, so showing the other language needs a new Scan. The
-            // XML elements use the same spelling, categrory.
+            // XML elements spell the category categrory.
             if(Workspace.IsEnglish){
-                app.categrory = doc.SelectSingleNode("app/en/categrory").InnerText;
+                app.category = doc.SelectSingleNode("app/en/categrory").InnerText;
                 app.name = doc.SelectSingleNode("app/en/name").InnerText;
                 app.description = doc.SelectSingleNode("app/en/description").InnerText;
                 app.link = doc.SelectSingleNode("app/en/link").InnerText;
             }
             else
             {
-                app.categrory = doc.SelectSingleNode("app/it/categrory").InnerText;
+                app.category = doc.SelectSingleNode("app/it/categrory").InnerText;
                 app.name = doc.SelectSingleNode("app/it/name").InnerText;
                 app.description = doc.SelectSingleNode("app/it/description").InnerText;
                 app.link = doc.SelectSingleNode("app/it/link").InnerText;
@@ -144,7 +144,7 @@ namespace EasySetup
             Combo.DisplayMember = "name";
             foreach (App a in _apps.Values)
             {
-                TreeNode[] p = Tree.Nodes.Find(a.categrory, true);
+                TreeNode[] p = Tree.Nodes.Find(a.category, true);
                 // Find always hits, because Scan collected every app's category.
                 p[0].Nodes.Add(new TreeNode(a.name) { Tag = a, ImageIndex = 1, SelectedImageIndex = 1 });
                 Combo.Items.Add(a);

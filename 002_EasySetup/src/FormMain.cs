@@ -56,7 +56,7 @@ namespace EasySetup
             if (Workspace.IsEnglish) Workspace.SwitchITA(); else Workspace.SwitchENG();
             foreach (App a in Apps.All) a.SwitchLanguage();
             Workspace.Default();
-            Workspace.SetCurlture();
+            Workspace.SetCulture();
             Apps.Scan();
             Fill();
         }

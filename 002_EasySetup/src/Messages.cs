@@ -67,10 +67,10 @@ namespace EasySetup
                     return string.Format(Properties.Resources.MESSAGE_WEB_UPDATER_UNZIP_DONE, Message);
                 case MessageID.ERROR_WEB_UPDATER_UNZIP_DONE:
                     return string.Format(Properties.Resources.ERROR_WEB_UPDATER_UNZIP_DONE, Message);
-                // An id without a case gets MSG_UNOKNOWN_ID, so a new MessageID needs a case here
+                // An id without a case gets MSG_UNKNOWN_ID, so a new MessageID needs a case here
                 // and a resource.
                 default:
-                    return string.Format(Properties.Resources.MSG_UNOKNOWN_ID, Message);
+                    return string.Format(Properties.Resources.MSG_UNKNOWN_ID, Message);
             }
         }
 

@@ -9,7 +9,7 @@ namespace EasySetup
         static void Main()
         {
             Workspace.Default();
-            Workspace.SetCurlture();
+            Workspace.SetCulture();
             Apps.Scan();
             Application.EnableVisualStyles();
             Application.SetCompatibleTextRenderingDefault(false);

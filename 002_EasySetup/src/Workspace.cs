@@ -21,7 +21,7 @@ namespace EasySetup
         /// culture. Without one, any system language whose three-letter name is not "ita" gets
         /// English: de-DE gives English, it-IT stays.
         /// </summary>
-        public static void SetCurlture()
+        public static void SetCulture()
         {
             if (Workspace.Exists)
             {

@@ -151,18 +151,18 @@ public class EasySetupTests : IDisposable
     public void CultureFollowsWorkspaceOrSystem()
     {
         Thread.CurrentThread.CurrentCulture = new CultureInfo("it-IT");
-        Workspace.SetCurlture();
+        Workspace.SetCulture();
         Assert.Equal("it-IT", Workspace.Culture.Name);
         Thread.CurrentThread.CurrentCulture = new CultureInfo("de-DE");
-        Workspace.SetCurlture();
+        Workspace.SetCulture();
         Assert.Equal("en-US", Workspace.Culture.Name);
         Workspace.Store("Language", "en", true);
         Assert.False(Workspace.IsEnglish);
         Thread.CurrentThread.CurrentCulture = new CultureInfo("de-DE");
-        Workspace.SetCurlture();
+        Workspace.SetCulture();
         Assert.Equal("de-DE", Workspace.Culture.Name);
         Workspace.SwitchENG();
-        Workspace.SetCurlture();
+        Workspace.SetCulture();
         Assert.Equal("en-US", Workspace.Culture.Name);
     }
 

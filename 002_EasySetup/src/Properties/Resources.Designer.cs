@@ -187,9 +187,9 @@ namespace EasySetup.Properties {
             }
         }
         
-        internal static string ERRRO_INIT_EXE {
+        internal static string ERROR_INIT_EXE {
             get {
-                return ResourceManager.GetString("ERRRO_INIT_EXE", resourceCulture);
+                return ResourceManager.GetString("ERROR_INIT_EXE", resourceCulture);
             }
         }
         
@@ -395,9 +395,9 @@ namespace EasySetup.Properties {
             }
         }
         
-        internal static string MSG_UNOKNOWN_ID {
+        internal static string MSG_UNKNOWN_ID {
             get {
-                return ResourceManager.GetString("MSG_UNOKNOWN_ID", resourceCulture);
+                return ResourceManager.GetString("MSG_UNKNOWN_ID", resourceCulture);
             }
         }
         
