@@ -130,7 +130,7 @@ Public Class frmOffset
 
         Catch ex As Exception
             If mSer.Serial_isOpen() Then mSer.Serial_Close()
-            visualizzaMsg(My.Resources.errReadRRtd)
+            visualizzaMsg(My.Resources.errReadRtd)
             DialogResult = DialogResult.Cancel
             Me.Hide()
         End Try

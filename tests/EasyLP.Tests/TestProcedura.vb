@@ -125,7 +125,7 @@ Public Class TestProcedura
             Dim o As EasyLP.frmOffset = Nothing
             msg.Azione = Sub(w) o = CType(w, EasyLP.frmOffset)
             Clic(f, "btnCorrezione")
-            Assert.Equal({Testo("ccRTD"), Testo("errReadRRtd")}, msg.Testi)
+            Assert.Equal({Testo("ccRTD"), Testo("errReadRtd")}, msg.Testi)
             Assert.Equal("0", f.txtOffset.Text)
             If senza18 Then Assert.False(Campo(o, "mSer").Serial_isOpen())
         End Using

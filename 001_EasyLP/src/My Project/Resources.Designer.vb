@@ -85,9 +85,9 @@ Namespace My.Resources
             End Get
         End Property
         
-        Friend ReadOnly Property errReadRRtd() As String
+        Friend ReadOnly Property errReadRtd() As String
             Get
-                Return ResourceManager.GetString("errReadRRtd", resourceCulture)
+                Return ResourceManager.GetString("errReadRtd", resourceCulture)
             End Get
         End Property
         
